@@ -30,7 +30,16 @@ Module M_Main
     Public GReadCnt As Integer                          'Global Read Counter
     ''' <summary>
     ''' Set to the folder of the chosen file, with its trailing backslash.
+    ''' Paths are built by plain concatenation, so GPathName must end with a separator.
     ''' </summary>
     Public GPathName As String                          '"C:\dat12\"
     Public GSheetName As String
+
+
+    <System.STAThread()> _
+    Public Sub main()
+        AppDir = System.Windows.Forms.Application.StartupPath
+        System.Windows.Forms.Application.Run(New Frm_main())
+
+    End Sub
 End Module
