@@ -67,7 +67,7 @@ Public Class Frm_main
             ' example, "C:\dat12\Line1(Tagname).dbf" gives Index 9, folder "C:\dat12\" and base
             ' "Line1".
             Tmp = txt_TagNameFile.Text.Split("("c)
-            Index = InStrRev(Tmp(0), "\", , CompareMethod.Binary)
+            Index = InStrRev(Tmp(0), IO.Path.DirectorySeparatorChar, , CompareMethod.Binary)
             Tmp(1) = VB.Mid(Tmp(0), (Index + 1))         '\File
             Bin_Str = VB.Mid(Tmp(0), 1, Index)            'C:\dat12\
             GFileName = Tmp(1) & "(Wide)"                 '\File(Wide)

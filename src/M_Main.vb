@@ -29,7 +29,7 @@ Module M_Main
     Public OutTag() As TagDetail
     Public GReadCnt As Integer                          'Global Read Counter
     ''' <summary>
-    ''' Set to the folder of the chosen file, with its trailing backslash.
+    ''' Set to the folder of the chosen file, with its trailing directory separator.
     ''' Paths are built by plain concatenation, so GPathName must end with a separator.
     ''' </summary>
     Public GPathName As String                          '"C:\dat12\"
