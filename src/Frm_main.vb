@@ -198,6 +198,7 @@ Public Class Frm_main
                 Buff(CntTmp).TagValue = Nothing
                 OutTag = Buff
             End If
+            ReDim Preserve OutTag(CntTmp - 1)
             CntTmp = (CntTmp - 2)
 
 
