@@ -43,7 +43,11 @@ Partial Public Class frm_time
         Else
             Dim Msrt, MEnt As String
             ' A blank box equals Nothing, so an empty From starts at 00:00 and an empty To ends at
-            ' 23:59.
+            ' 23:59. Other text that is no time keeps the window open to be put right.
+            If Not (txt_from.Text = Nothing Or IsDate(txt_from.Text)) Or Not (Txt_to.Text = Nothing Or IsDate(Txt_to.Text)) Then
+                MsgBox("Please enter the times as HH:mm, such as 10:15.", MsgBoxStyle.Exclamation)
+                Exit Sub
+            End If
             If txt_from.Text = Nothing Then
 
                 Msrt = Format(CDate("00:00"), "HH:mm")

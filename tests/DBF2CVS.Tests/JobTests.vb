@@ -205,6 +205,8 @@ Public Class JobTests
         Assert.Equal({"""10:00:00"",""20.5""", """10:15:30"",""21""", """11:00:00"",""21.5"""},
                      Convert("Line1", "10:00", "11:00"))
         Assert.Equal(4, Convert("Line1", "", "").Length)
+        ' Text that is no time is refused with a message, and nothing is written.
+        Assert.Throws(Of IO.FileNotFoundException)(Function() Convert("Line1", "10:00", "abc"))
     End Sub
 
     <Fact>
