@@ -8,63 +8,69 @@ Module Routine
         Dim xlApp As Excel.Application
         Dim xlWs As Excel.Worksheet
         xlApp = New Excel.Application
-        xlWs = xlApp.ActiveSheet
-        xlWs = xlApp.Workbooks.Open(FullName).Sheets(SheetName)
+        Try
+            xlWs = xlApp.ActiveSheet
+            xlWs = xlApp.Workbooks.Open(FullName).Sheets(SheetName)
 
-        If TypeA = 1 Then       'Read Tag File
-            ' Row 1 holds headers; the first empty cell in column A ends the list.
-            Dim RowNum As Integer = 2
-            Dim Index As Integer = 0
-            While xlWs.Cells(RowNum, 1).value <> Nothing
-                Index = Index + 1
-                ' Index 0 is left empty and tags start at 1, which is why later loops run from 1
-                ' to Length - 1.
-                ReDim Preserve x(Index)
-                x(Index).TagName = xlWs.Cells(RowNum, 1).value
-                x(Index).TagValue = xlWs.Cells(RowNum, 2).value
-                RowNum = RowNum + 1
-            End While
-            TagIndex = Index        'Total Tag
+            If TypeA = 1 Then       'Read Tag File
+                ' Row 1 holds headers; the first empty cell in column A ends the list.
+                Dim RowNum As Integer = 2
+                Dim Index As Integer = 0
+                While xlWs.Cells(RowNum, 1).value <> Nothing
+                    Index = Index + 1
+                    ' Index 0 is left empty and tags start at 1, which is why later loops run from 1
+                    ' to Length - 1.
+                    ReDim Preserve x(Index)
+                    x(Index).TagName = xlWs.Cells(RowNum, 1).value
+                    x(Index).TagValue = xlWs.Cells(RowNum, 2).value
+                    RowNum = RowNum + 1
+                End While
+                TagIndex = Index        'Total Tag
 
-        ElseIf TypeA = 2 Then        'Create csv file
-            FileOpen(1, GPathName & GFileName & ".csv", OpenMode.Append)
+            ElseIf TypeA = 2 Then        'Create csv file
+                FileOpen(1, GPathName & GFileName & ".csv", OpenMode.Append)
 
-            Dim RowNum, LineNum, HStart, LenArr As Integer
-            Dim tmp As String
-            RowNum = 2
-            LenArr = OutTag.Length - 1
-            ' A "Millitm" header in column 3 shifts every tag value one column to the right.
-            If String.Compare(xlWs.Cells(1, 3).value, "Millitm") = 0 Then
-                HStart = 5
-            Else
-                HStart = 4
-            End If
-            While xlWs.Cells(RowNum, 1).value <> Nothing
-                With xlWs
-                    tmp = Format(CDate(xlWs.Cells(RowNum, 2).value), "HH:mm:ss")
-                    Write(1, tmp)
-                    For LineNum = 1 To LenArr
-                        ' Each tag takes two columns: TagValue 3 with HStart 4 reads column 3 + 3
-                        ' + 4 = 10.
-                        tmp = xlWs.Cells(RowNum, OutTag(LineNum).TagValue + OutTag(LineNum).TagValue + HStart).value
-                        ' Write separates fields with commas; only the last tag ends the record
-                        ' with WriteLine.
-                        If LineNum = LenArr Then
-                            WriteLine(1, tmp)
-                        Else
+                Try
+                    Dim RowNum, LineNum, HStart, LenArr As Integer
+                    Dim tmp As String
+                    RowNum = 2
+                    LenArr = OutTag.Length - 1
+                    ' A "Millitm" header in column 3 shifts every tag value one column to the right.
+                    If String.Compare(xlWs.Cells(1, 3).value, "Millitm") = 0 Then
+                        HStart = 5
+                    Else
+                        HStart = 4
+                    End If
+                    While xlWs.Cells(RowNum, 1).value <> Nothing
+                        With xlWs
+                            tmp = Format(CDate(xlWs.Cells(RowNum, 2).value), "HH:mm:ss")
                             Write(1, tmp)
-                        End If
-                    Next
-                End With
-                RowNum = RowNum + 1
-            End While
-            FileClose(1)
-            MsgBox("Transfer Complete!", MsgBoxStyle.Information)
+                            For LineNum = 1 To LenArr
+                                ' Each tag takes two columns: TagValue 3 with HStart 4 reads column 3 + 3
+                                ' + 4 = 10.
+                                tmp = xlWs.Cells(RowNum, OutTag(LineNum).TagValue + OutTag(LineNum).TagValue + HStart).value
+                                ' Write separates fields with commas; only the last tag ends the record
+                                ' with WriteLine.
+                                If LineNum = LenArr Then
+                                    WriteLine(1, tmp)
+                                Else
+                                    Write(1, tmp)
+                                End If
+                            Next
+                        End With
+                        RowNum = RowNum + 1
+                    End While
+                Finally
+                    FileClose(1)
+                End Try
+                MsgBox("Transfer Complete!", MsgBoxStyle.Information)
 
-        End If
+            End If
 
-        xlWs = Nothing
-        xlApp.Quit()
+            xlWs = Nothing
+        Finally
+            xlApp.Quit()
+        End Try
 
         Return x
 
@@ -75,47 +81,53 @@ Module Routine
         Dim xlWs As Excel.Worksheet
 
         xlApp = New Excel.Application
-        xlWs = xlApp.ActiveSheet
-        xlWs = xlApp.Workbooks.Open(FullName).Sheets(SheetName)
+        Try
+            xlWs = xlApp.ActiveSheet
+            xlWs = xlApp.Workbooks.Open(FullName).Sheets(SheetName)
 
-        'Create csv file
-        FileOpen(1, GPathName & GFileName & ".csv", OpenMode.Append)
+            'Create csv file
+            FileOpen(1, GPathName & GFileName & ".csv", OpenMode.Append)
 
-        Dim RowNum, LineNum, HStart, LenArr As Integer
-        Dim tmp As String
-        RowNum = 2
-        LenArr = OutTag.Length - 1
-        If String.Compare(xlWs.Cells(1, 3).value, "Millitm") = 0 Then
-            HStart = 5
-        Else
-            HStart = 4
-        End If
-        While xlWs.Cells(RowNum, 1).value <> Nothing
-            With xlWs
-                ' Both bounds are inclusive; rows outside are skipped, but scanning still runs
-                ' until column A is empty.
-                If CDate(.Cells(RowNum, 2).value) >= CDate(StartTime) And CDate(.Cells(RowNum, 2).value) <= CDate(EndTime) Then
-
-                    tmp = Format(CDate(.Cells(RowNum, 2).value), "HH:mm:ss")
-                    Write(1, tmp)
-                    For LineNum = 1 To LenArr
-                        tmp = .Cells(RowNum, OutTag(LineNum).TagValue + OutTag(LineNum).TagValue + HStart).value
-                        If LineNum = LenArr Then
-                            WriteLine(1, tmp)
-                        Else
-                            Write(1, tmp)
-                        End If
-                    Next
+            Try
+                Dim RowNum, LineNum, HStart, LenArr As Integer
+                Dim tmp As String
+                RowNum = 2
+                LenArr = OutTag.Length - 1
+                If String.Compare(xlWs.Cells(1, 3).value, "Millitm") = 0 Then
+                    HStart = 5
+                Else
+                    HStart = 4
                 End If
+                While xlWs.Cells(RowNum, 1).value <> Nothing
+                    With xlWs
+                        ' Both bounds are inclusive; rows outside are skipped, but scanning still runs
+                        ' until column A is empty.
+                        If CDate(.Cells(RowNum, 2).value) >= CDate(StartTime) And CDate(.Cells(RowNum, 2).value) <= CDate(EndTime) Then
 
-            End With
-            RowNum = RowNum + 1
+                            tmp = Format(CDate(.Cells(RowNum, 2).value), "HH:mm:ss")
+                            Write(1, tmp)
+                            For LineNum = 1 To LenArr
+                                tmp = .Cells(RowNum, OutTag(LineNum).TagValue + OutTag(LineNum).TagValue + HStart).value
+                                If LineNum = LenArr Then
+                                    WriteLine(1, tmp)
+                                Else
+                                    Write(1, tmp)
+                                End If
+                            Next
+                        End If
 
-        End While
-        FileClose(1)
-        MsgBox("Transfer Complete!", MsgBoxStyle.Information)
+                    End With
+                    RowNum = RowNum + 1
 
-        xlWs = Nothing
-        xlApp.Quit()
+                End While
+            Finally
+                FileClose(1)
+            End Try
+            MsgBox("Transfer Complete!", MsgBoxStyle.Information)
+
+            xlWs = Nothing
+        Finally
+            xlApp.Quit()
+        End Try
     End Function
 End Module
