@@ -54,8 +54,7 @@ Public Class Frm_main
     End Sub
 
     Private Sub But_OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles But_OK.Click
-        Dim TagDetail() As TagDetail
-        Dim Tag_Cnt, Bin_Str, File_Tmp As String
+        Dim Path_Str, File_Tmp As String
         Dim Index, Tag_Index As Integer
         Dim Tmp(2) As String
 
@@ -69,7 +68,7 @@ Public Class Frm_main
             Tmp = txt_TagNameFile.Text.Split("("c)
             Index = InStrRev(Tmp(0), IO.Path.DirectorySeparatorChar, , CompareMethod.Binary)
             Tmp(1) = VB.Mid(Tmp(0), (Index + 1))         '\File
-            Bin_Str = VB.Mid(Tmp(0), 1, Index)            'C:\dat12\
+            Path_Str = VB.Mid(Tmp(0), 1, Index)           'C:\dat12\
             GFileName = Tmp(1) & "(Wide)"                 '\File(Wide)
             Tmp(1) = Tmp(1) & "(Tagname)"                 '\File(Tagname)
             'Cut text only 31 characters
@@ -85,18 +84,15 @@ Public Class Frm_main
             Else
                 GSheetName = GFileName
             End If
-            GPathName = Bin_Str                               'C:\dat12\"
+            GPathName = Path_Str                              'C:\dat12\"
 
             ' OutTag is not reset here. New selections overwrite it from index 1, because But_Add
             ' indexes it by LV_NewTag's count.
             LV_OrgTag.Clear()
             LV_NewTag.Clear()
-            TagDetail = OpenTagFile(File_Tmp, txt_TagNameFile.Text, 1)
+            GTag = OpenTagFile(File_Tmp, txt_TagNameFile.Text, 1)      'add data to Global Tagname
             LV_OrgTag.Enabled = True
             LV_NewTag.Enabled = True
-            ReDim GTag((TagIndex))
-            GTag = TagDetail                                  'add data to Global Tagname
-            TagDetail = Nothing
             ' TagIndex must be the highest filled GTag index.
             For Tag_Index = 1 To TagIndex
                 LV_OrgTag.Items.Add(GTag(Tag_Index).TagName)
@@ -105,11 +101,11 @@ Public Class Frm_main
     End Sub
     Private Sub But_Add_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles But_Add.Click
         Dim Nsel, Index As Integer
-        Dim CntTmp, CntOld As Integer
+        Dim CntNew, CntOld As Integer
         Dim Buff() As TagDetail
 
         CntOld = LV_OrgTag.Items.Count               'Old Item
-        CntTmp = LV_NewTag.Items.Count                'New Item
+        CntNew = LV_NewTag.Items.Count                'New Item
         If CntOld <> 0 Then
             ' Arrays are reference types, so Buff and GTag are the same array and the shifts below
             ' edit GTag in place.
@@ -123,16 +119,16 @@ Public Class Frm_main
                 Nsel = LV_OrgTag.FocusedItem.Index
             End If
             LV_NewTag.Items.Add(Buff(Nsel + 1).TagName)
-            ReDim Preserve OutTag(CntTmp + 1)
-            OutTag(CntTmp + 1).TagName = Buff(Nsel + 1).TagName
-            OutTag(CntTmp + 1).TagValue = Buff(Nsel + 1).TagValue
+            ReDim Preserve OutTag(CntNew + 1)
+            OutTag(CntNew + 1).TagName = Buff(Nsel + 1).TagName
+            OutTag(CntNew + 1).TagValue = Buff(Nsel + 1).TagValue
 
             'Update Global array(GTag) to new array
             If Nsel <> (CntOld - 1) Then
                 'No selected at last item of listview
                 For Index = (Nsel + 2) To CntOld
-                    Buff((Index - 1)).TagName = Buff(Index).TagName
-                    Buff((Index - 1)).TagValue = Buff(Index).TagValue
+                    Buff(Index - 1).TagName = Buff(Index).TagName
+                    Buff(Index - 1).TagValue = Buff(Index).TagValue
                 Next Index
                 Buff(CntOld).TagName = Nothing
                 Buff(CntOld).TagValue = Nothing
@@ -162,12 +158,12 @@ Public Class Frm_main
 
     Private Sub But_Del_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles But_Del.Click
         Dim Nsel, Index As Integer
-        Dim CntTmp, CntOld As Integer
+        Dim CntNew, CntOld As Integer
         Dim Buff() As TagDetail
 
         CntOld = LV_OrgTag.Items.Count               'Old Item
-        CntTmp = LV_NewTag.Items.Count                'New Item
-        If CntTmp <> 0 Then
+        CntNew = LV_NewTag.Items.Count                'New Item
+        If CntNew <> 0 Then
             Buff = OutTag
             If LV_NewTag.FocusedItem Is Nothing Then
 
@@ -183,27 +179,27 @@ Public Class Frm_main
             GTag(CntOld + 1).TagValue = Buff(Nsel + 1).TagValue
 
             'Update Global array(OutTag) to new array
-            If Nsel <> (CntTmp - 1) Then
+            If Nsel <> (CntNew - 1) Then
                 'No selected at last item of listview
-                For Index = (Nsel + 2) To CntTmp
-                    Buff((Index - 1)).TagName = Buff(Index).TagName
-                    Buff((Index - 1)).TagValue = Buff(Index).TagValue
+                For Index = (Nsel + 2) To CntNew
+                    Buff(Index - 1).TagName = Buff(Index).TagName
+                    Buff(Index - 1).TagValue = Buff(Index).TagValue
                 Next Index
-                Buff(CntTmp).TagName = Nothing
-                Buff(CntTmp).TagValue = Nothing
+                Buff(CntNew).TagName = Nothing
+                Buff(CntNew).TagValue = Nothing
                 OutTag = Buff
             Else
                 'Selected at last of item in listview
-                Buff(CntTmp).TagName = Nothing
-                Buff(CntTmp).TagValue = Nothing
+                Buff(CntNew).TagName = Nothing
+                Buff(CntNew).TagValue = Nothing
                 OutTag = Buff
             End If
-            ReDim Preserve OutTag(CntTmp - 1)
-            CntTmp = (CntTmp - 2)
+            ReDim Preserve OutTag(CntNew - 1)
+            CntNew = (CntNew - 2)
 
 
             LV_NewTag.Items.Clear()
-            For Index = 0 To CntTmp
+            For Index = 0 To CntNew
                 LV_NewTag.Items.Add(Buff(Index + 1).TagName)
             Next Index
         End If
