@@ -4,7 +4,7 @@ Module Routine
     ''' instead.
     ''' </summary>
     Public Function OpenTagFile(ByVal SheetName As String, ByVal FullName As String, ByVal TypeA As Single) As M_Main.TagDetail()
-        Dim x As M_Main.TagDetail()
+        Dim Tags As M_Main.TagDetail()
         Dim xlApp As Excel.Application
         Dim xlWs As Excel.Worksheet
         xlApp = New Excel.Application
@@ -20,9 +20,9 @@ Module Routine
                     Index = Index + 1
                     ' Index 0 is left empty and tags start at 1, which is why later loops run from 1
                     ' to Length - 1.
-                    ReDim Preserve x(Index)
-                    x(Index).TagName = xlWs.Cells(RowNum, 1).value
-                    x(Index).TagValue = xlWs.Cells(RowNum, 2).value
+                    ReDim Preserve Tags(Index)
+                    Tags(Index).TagName = xlWs.Cells(RowNum, 1).value
+                    Tags(Index).TagValue = xlWs.Cells(RowNum, 2).value
                     RowNum = RowNum + 1
                 End While
                 TagIndex = Index        'Total Tag
@@ -31,7 +31,7 @@ Module Routine
                 FileOpen(1, GPathName & GFileName & ".csv", OpenMode.Append)
 
                 Try
-                    Dim RowNum, LineNum, HStart, LenArr As Integer
+                    Dim RowNum, TagNum, HStart, LenArr As Integer
                     Dim tmp As String
                     RowNum = 2
                     LenArr = OutTag.Length - 1
@@ -45,13 +45,13 @@ Module Routine
                         With xlWs
                             tmp = Format(CDate(xlWs.Cells(RowNum, 2).value), "HH:mm:ss")
                             Write(1, tmp)
-                            For LineNum = 1 To LenArr
+                            For TagNum = 1 To LenArr
                                 ' Each tag takes two columns: TagValue 3 with HStart 4 reads column 3 + 3
                                 ' + 4 = 10.
-                                tmp = xlWs.Cells(RowNum, OutTag(LineNum).TagValue + OutTag(LineNum).TagValue + HStart).value
+                                tmp = xlWs.Cells(RowNum, OutTag(TagNum).TagValue + OutTag(TagNum).TagValue + HStart).value
                                 ' Write separates fields with commas; only the last tag ends the record
                                 ' with WriteLine.
-                                If LineNum = LenArr Then
+                                If TagNum = LenArr Then
                                     WriteLine(1, tmp)
                                 Else
                                     Write(1, tmp)
@@ -72,7 +72,7 @@ Module Routine
             xlApp.Quit()
         End Try
 
-        Return x
+        Return Tags
 
     End Function
 
@@ -89,7 +89,7 @@ Module Routine
             FileOpen(1, GPathName & GFileName & ".csv", OpenMode.Append)
 
             Try
-                Dim RowNum, LineNum, HStart, LenArr As Integer
+                Dim RowNum, TagNum, HStart, LenArr As Integer
                 Dim tmp As String
                 RowNum = 2
                 LenArr = OutTag.Length - 1
@@ -106,9 +106,9 @@ Module Routine
 
                             tmp = Format(CDate(.Cells(RowNum, 2).value), "HH:mm:ss")
                             Write(1, tmp)
-                            For LineNum = 1 To LenArr
-                                tmp = .Cells(RowNum, OutTag(LineNum).TagValue + OutTag(LineNum).TagValue + HStart).value
-                                If LineNum = LenArr Then
+                            For TagNum = 1 To LenArr
+                                tmp = .Cells(RowNum, OutTag(TagNum).TagValue + OutTag(TagNum).TagValue + HStart).value
+                                If TagNum = LenArr Then
                                     WriteLine(1, tmp)
                                 Else
                                     Write(1, tmp)
