@@ -41,7 +41,7 @@ Partial Public Class frm_time
             OpenTagFile(GSheetName, GPathName & GFileName & ".dbf", 2)
             Me.Close()
         Else
-            Dim Msrt, MEnt As String
+            Dim StartTime, EndTime As String
             ' A blank box equals Nothing, so an empty From starts at 00:00 and an empty To ends at
             ' 23:59. Other text that is no time keeps the window open to be put right.
             If Not (txt_from.Text = Nothing Or IsDate(txt_from.Text)) Or Not (Txt_to.Text = Nothing Or IsDate(Txt_to.Text)) Then
@@ -50,19 +50,19 @@ Partial Public Class frm_time
             End If
             If txt_from.Text = Nothing Then
 
-                Msrt = Format(CDate("00:00"), "HH:mm")
+                StartTime = "00:00"
             Else
-                Msrt = Format(CDate(txt_from.Text), "HH:mm")
+                StartTime = Format(CDate(txt_from.Text), "HH:mm")
             End If
             If Txt_to.Text = Nothing Then
-                MEnt = Format(CDate("23:59"), "HH:mm")
+                EndTime = "23:59"
             Else
 
                 ' The text must parse as a time. Seconds are dropped, so a row at 10:15:30 lies
                 ' past an end of 10:15.
-                MEnt = Format(CDate(Txt_to.Text), "HH:mm")
+                EndTime = Format(CDate(Txt_to.Text), "HH:mm")
             End If
-            OpenTagFile(GSheetName, GPathName & GFileName & ".dbf", Msrt, MEnt)
+            OpenTagFile(GSheetName, GPathName & GFileName & ".dbf", StartTime, EndTime)
             Me.Close()
         End If
 
